@@ -9,8 +9,9 @@ Partial Class Laundry_DamageEntryList
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         ' Show and the refresh post back asynchronously, so that UpdatePanel2 refreshes alone.
-        ScriptManager.GetCurrent(Me).RegisterAsyncPostBackControl(btnSearchDate)
-        ScriptManager.GetCurrent(Me).RegisterAsyncPostBackControl(btnCounterChange)
+        Dim manager As ScriptManager = ScriptManager.GetCurrent(Me)
+        manager.RegisterAsyncPostBackControl(btnSearchDate)
+        manager.RegisterAsyncPostBackControl(btnCounterChange)
     End Sub
 
     Protected Sub btnSearchDate_ServerClick(ByVal sender As Object, ByVal e As EventArgs) Handles btnSearchDate.ServerClick
