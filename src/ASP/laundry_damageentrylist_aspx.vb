@@ -149,29 +149,19 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.ID = "DivResultEntry"
             CType(ctrl, IAttributeAccessor).SetAttribute("style", "margin-top: -36px;position:absolute;  margin-left: 21%;" & vbCrLf & "                width: 45%;")
-            Dim fromDate As HtmlInputText
-            Dim fromHidden As HtmlInputHidden
-            Dim toDate As HtmlInputText
-            Dim toHidden As HtmlInputHidden
-            Dim searchButton As HtmlInputButton
             Dim parser As IParserAccessor = CType(ctrl, IParserAccessor)
             ' Children render in the order added: From label, From box, hidden field, To label, To
             ' box, hidden field, Show button.
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                <span id="""" class=""UserName"" style=""cursor: default; margin-left: 10px; font-size: 12px;" & vbCrLf & "                    padding-right: 5px; font-weight: bold; "">From</span>" & vbCrLf & "                "))
-            fromDate = Me.__BuildControltxtFRMdate()
-            parser.AddParsedSubObject(fromDate)
+            parser.AddParsedSubObject(Me.__BuildControltxtFRMdate())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                "))
-            fromHidden = Me.__BuildControlhidFrmDate()
-            parser.AddParsedSubObject(fromHidden)
+            parser.AddParsedSubObject(Me.__BuildControlhidFrmDate())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                <span id="""" class=""UserName"" style=""cursor: default; margin-left: 10px; font-size: 12px;" & vbCrLf & "                    padding-right: 5px; font-weight: bold; "">To</span>" & vbCrLf & "                "))
-            toDate = Me.__BuildControltxtTOdate()
-            parser.AddParsedSubObject(toDate)
+            parser.AddParsedSubObject(Me.__BuildControltxtTOdate())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                "))
-            toHidden = Me.__BuildControlhidToDate()
-            parser.AddParsedSubObject(toHidden)
+            parser.AddParsedSubObject(Me.__BuildControlhidToDate())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                "))
-            searchButton = Me.__BuildControlbtnSearchDate()
-            parser.AddParsedSubObject(searchButton)
+            parser.AddParsedSubObject(Me.__BuildControlbtnSearchDate())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(7815, 296, True))
             Return ctrl
         End Function
@@ -187,8 +177,7 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Private Sub __BuildControl__control5(ByVal __ctrl As HtmlTableCellCollection)
-            Dim cell As HtmlTableCell = Me.__BuildControl__control6()
-            __ctrl.Add(cell)
+            __ctrl.Add(Me.__BuildControl__control6())
         End Sub
 
         <DebuggerNonUserCode()>
@@ -200,8 +189,7 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Private Sub __BuildControl__control3(ByVal __ctrl As HtmlTableRowCollection)
-            Dim row As HtmlTableRow = Me.__BuildControl__control4()
-            __ctrl.Add(row)
+            __ctrl.Add(Me.__BuildControl__control4())
         End Sub
 
         <DebuggerNonUserCode()>
@@ -252,7 +240,7 @@ Namespace ASP
             target.SetDataBoundString(0, Convert.ToString(Container.ItemIndex + 1, CultureInfo.CurrentCulture))
             ' CDate needs a real date in LDD_DDATE. A null value fails the cast and stops binding
             ' of the list.
-            target.SetDataBoundString(1, Convert.ToString(New GenFunction().GetDateString(CDate(Container.DataItem("LDD_DDATE")), "dd/MM/yyyy"), CultureInfo.CurrentCulture))
+            target.SetDataBoundString(1, New GenFunction().GetDateString(CDate(Container.DataItem("LDD_DDATE")), "dd/MM/yyyy"))
             ' The item name is HTML-encoded so it renders as text, not markup.
             target.SetDataBoundString(2, HttpUtility.HtmlEncode(Convert.ToString(Container.DataItem("ITEMNAME"), CultureInfo.CurrentCulture)))
             ' Int rounds toward negative infinity, so a quantity of 2.9 shows as 2 and -2.5 shows
@@ -268,9 +256,8 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Private Sub __BuildControl__control10(ByVal __ctrl As Control)
-            Dim literal As DataBoundLiteralControl = Me.__BuildControl__control11()
             Dim parser As IParserAccessor = CType(__ctrl, IParserAccessor)
-            parser.AddParsedSubObject(literal)
+            parser.AddParsedSubObject(Me.__BuildControl__control11())
         End Sub
 
         <DebuggerNonUserCode()>
@@ -298,11 +285,9 @@ Namespace ASP
             Dim ctrl As HtmlGenericControl = New HtmlGenericControl("div")
             Me.divRpt = ctrl
             ctrl.ID = "divRpt"
-            Dim list As Repeater
             Dim parser As IParserAccessor = CType(ctrl, IParserAccessor)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                "))
-            list = Me.__BuildControlrptList()
-            parser.AddParsedSubObject(list)
+            parser.AddParsedSubObject(Me.__BuildControlrptList())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            "))
             Return ctrl
         End Function
@@ -323,14 +308,11 @@ Namespace ASP
         <DebuggerNonUserCode()>
         Private Function __BuildControl__control8() As HtmlTableCell
             Dim ctrl As HtmlTableCell = New HtmlTableCell("td")
-            Dim reportDiv, infoDivision As HtmlGenericControl
             Dim parser As IParserAccessor = CType(ctrl, IParserAccessor)
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(10366, 470, True))
-            reportDiv = Me.__BuildControldivRpt()
-            parser.AddParsedSubObject(reportDiv)
+            parser.AddParsedSubObject(Me.__BuildControldivRpt())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            "))
-            infoDivision = Me.__BuildControlinfodiv()
-            parser.AddParsedSubObject(infoDivision)
+            parser.AddParsedSubObject(Me.__BuildControlinfodiv())
             ' These closing tags end a div and table that begin in the resource text added before
             ' the report div.
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                        </div>" & vbCrLf & "                                    </td>" & vbCrLf & "                                </tr>" & vbCrLf & "                            </table>" & vbCrLf & "                            " & vbCrLf & "                        "))
@@ -339,8 +321,7 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Private Sub __BuildControl__control7(ByVal __ctrl As HtmlTableCellCollection)
-            Dim cell As HtmlTableCell = Me.__BuildControl__control8()
-            __ctrl.Add(cell)
+            __ctrl.Add(Me.__BuildControl__control8())
         End Sub
 
         <DebuggerNonUserCode()>
@@ -355,25 +336,17 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Private Sub __BuildControl__control2(ByVal __ctrl As Control)
-            Dim counterChange As HtmlInputText
-            Dim resultEntry As HtmlGenericControl
-            Dim titleTable As HtmlTable
-            Dim searchRow As HtmlTableRow
             Dim parser As IParserAccessor = CType(__ctrl, IParserAccessor)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "            "))
-            counterChange = Me.__BuildControlbtnCounterChange()
-            parser.AddParsedSubObject(counterChange)
+            parser.AddParsedSubObject(Me.__BuildControlbtnCounterChange())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "            "))
-            resultEntry = Me.__BuildControlDivResultEntry()
-            parser.AddParsedSubObject(resultEntry)
+            parser.AddParsedSubObject(Me.__BuildControlDivResultEntry())
             ' DivDashBoardOP opens here and is closed, along with the table, by the literal after
             ' SearchROW.
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "            <div id=""DivDashBoardOP"" class=""LGShadow"" style=""width: 99%; "">" & vbCrLf & "                <h1>" & vbCrLf & "                    "))
-            titleTable = Me.__BuildControlTable1()
-            parser.AddParsedSubObject(titleTable)
+            parser.AddParsedSubObject(Me.__BuildControlTable1())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(10836, 595, True))
-            searchRow = Me.__BuildControlSearchROW()
-            parser.AddParsedSubObject(searchRow)
+            parser.AddParsedSubObject(Me.__BuildControlSearchROW())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                </table> " & vbCrLf & "            </div>" & vbCrLf & "            </div>" & vbCrLf & "        "))
         End Sub
 
@@ -391,11 +364,9 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Private Sub __BuildControlContent2(ByVal __ctrl As Control)
-            Dim panel As UpdatePanel
             Dim parser As IParserAccessor = CType(__ctrl, IParserAccessor)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "   " & vbCrLf & "    <div id=""divLoadStatus"" class=""divLoadStatus"" style=""display: none;"">" & vbCrLf & "        Refreshing....</div>" & vbCrLf & vbCrLf & "    " & vbCrLf & "  "))
-            panel = Me.__BuildControlUpdatePanel2()
-            parser.AddParsedSubObject(panel)
+            parser.AddParsedSubObject(Me.__BuildControlUpdatePanel2())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf))
         End Sub
 
